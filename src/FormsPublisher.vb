@@ -352,7 +352,7 @@ Public Class FormsPublisher
         Me.lstvwSelectedFiles.Items.Clear()
 
         ' Move all fro local list view to selected list view
-        For Each item As ListViewItem In lstvwLocalFiles.Items
+        For Each item As ListViewItem In lstvwLocalFiles.Items.Cast(Of ListViewItem)().ToArray()
 
             ' A ListViewItem can belong to only one ListView at a time, so a clone is added before
             ' the original is removed.
@@ -367,7 +367,7 @@ Public Class FormsPublisher
 
         ' Move selected files from local list view to selected list view
 
-        For Each item As ListViewItem In lstvwLocalFiles.SelectedItems
+        For Each item As ListViewItem In lstvwLocalFiles.SelectedItems.Cast(Of ListViewItem)().ToArray()
 
             lstvwSelectedFiles.Items.Add(item.Clone())
             item.Remove()
@@ -378,7 +378,7 @@ Public Class FormsPublisher
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
 
-        For Each item As ListViewItem In lstvwSelectedFiles.SelectedItems
+        For Each item As ListViewItem In lstvwSelectedFiles.SelectedItems.Cast(Of ListViewItem)().ToArray()
 
             lstvwLocalFiles.Items.Add(item.Clone())
             item.Remove()
@@ -393,7 +393,7 @@ Public Class FormsPublisher
         Me.lstvwLocalFiles.Items.Clear()
 
         ' Remove all items from the Selected files list view
-        For Each item As ListViewItem In lstvwSelectedFiles.Items
+        For Each item As ListViewItem In lstvwSelectedFiles.Items.Cast(Of ListViewItem)().ToArray()
 
             lstvwLocalFiles.Items.Add(item.Clone())
             item.Remove()
@@ -559,7 +559,7 @@ Public Class FormsPublisher
         Dim strFilesCollection As String
         For Each strFilesCollection In files
 
-            Dim lvwItem As New ListViewItem(strFilesCollection.Substring(strFilesCollection.LastIndexOf("\") + 1))
+            Dim lvwItem As New ListViewItem(Path.GetFileName(strFilesCollection))
             lvwItem.SubItems.Add(FileDateTime(strFilesCollection).ToShortDateString + " " + FileDateTime(strFilesCollection).ToShortTimeString)
             lvwItem.Tag = strFilesCollection
 

@@ -25,6 +25,17 @@ Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Raises a control's event as the user's key or click does, through its protected On... method.
+    ''' </summary>
+    Sub Raise(target As Control, onEvent As String, args As EventArgs)
+        target.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    Function RowsOf(list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(item) item.Text).ToArray()
+    End Function
+
+    ''' <summary>
     ''' Runs showModal; once a window of type T is open inside it, hands it to act. What act throws is
     ''' thrown here, after the window is closed.
     ''' </summary>
