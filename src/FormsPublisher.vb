@@ -324,7 +324,7 @@ Public Class FormsPublisher
         Try
             If (System.IO.Directory.Exists(txtPublishServerLocation.Text)) Then
 
-                For Each item As ListViewItem In Me.lstvwSelectedFiles.Items
+                For Each item As ListViewItem In Me.lstvwSelectedFiles.Items.Cast(Of ListViewItem)().ToArray()
 
                     Trace("Publishing....... :" & item.Text)
                     Me.FixupXSN(item.Tag.ToString, txtPublishServerLocation.Text & "\" & item.Text, txtPublishReletiveURL.Text & item.Text)
