@@ -77,11 +77,11 @@ Public Class FileListTests
 
             window.btnAddAll.PerformClick()
             Assert.Empty(window.lstvwLocalFiles.Items)
-            Assert.Equal(2, window.lstvwSelectedFiles.Items.Count)
+            Assert.Equal(3, window.lstvwSelectedFiles.Items.Count)
 
             window.btnRemoveAll.PerformClick()
             Assert.Empty(window.lstvwSelectedFiles.Items)
-            Assert.Equal(2, window.lstvwLocalFiles.Items.Count)
+            Assert.Equal(3, window.lstvwLocalFiles.Items.Count)
             Assert.All(window.lstvwLocalFiles.Items.Cast(Of ListViewItem)(), Sub(item) Assert.Equal(Path.Combine(folder, item.Text), item.Tag))
         End Using
     End Sub

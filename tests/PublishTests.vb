@@ -79,12 +79,12 @@ Public Class PublishTests
     Sub FixupXsfReplacesEachKeysValueOnEveryLineAndLeavesTheRestOfTheLine()
         Dim folder = MakeFolder()
         Dim xsf = Path.Combine(folder, "manifest.xsf")
-        File.WriteAllText(xsf, "<a publishUrl=""old"" x=""1"">" & vbLf & "<b publishSaveUrl=""old2""/>" & vbLf & "<c y=""2""/>" & vbLf)
+        File.WriteAllText(xsf, "<a publishUrl=""old"" x=""1"">" & vbLf & vbLf & "<b publishSaveUrl=""old2""/>" & vbLf & "<c y=""2""/>" & vbLf)
         Dim keys As New Hashtable From {{"publishUrl", "new"}, {"publishSaveUrl", "new2"}}
         Using window As New FormsPublisher
             window.FixupXSF(xsf, xsf, keys)
         End Using
-        Assert.Equal({"<a publishUrl=""new"" x=""1""> ", "<b publishSaveUrl=""new2""/> ", "<c y=""2""/>"}, File.ReadAllLines(xsf))
+        Assert.Equal({"<a publishUrl=""new"" x=""1""> ", "", "<b publishSaveUrl=""new2""/> ", "<c y=""2""/>"}, File.ReadAllLines(xsf))
     End Sub
 
 End Class
