@@ -487,7 +487,7 @@ Public Class FormsPublisher
 
         ' Create an instance of AppConfig
         Dim AppConfig As New AppConfig
-        AppConfig.ConfigType = 1
+        AppConfig.ConfigType = ConfigFileType.AppConfig
 
         ' Load the default values from config
         Me.DefaultLocalDir = AppConfig.GetValue("DefaultLocalDir")
