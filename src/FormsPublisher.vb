@@ -88,7 +88,7 @@ Public Class FormsPublisher
                 extractExpandViewCommand = "/Y /E /L " & QuoteString(outputFolder)
             End If
 
-            Dim shellExOutput As String = Me.ShellExecute(QuoteString(g_ExtractExe) & " " & extractExpandViewCommand & " " & QuoteString(xsnInputPath), True)
+            Me.ShellExecute(QuoteString(g_ExtractExe) & " " & extractExpandViewCommand & " " & QuoteString(xsnInputPath), True)
 
         Catch ex As Exception
             Throw New Exception("Could not exctract the files from xsn.", ex)
@@ -136,7 +136,7 @@ Public Class FormsPublisher
             Dim makecabDirectivePath As String = Me.PathCombine(outputFolder, "makecab.ddf")
             Me.SaveToFile(makecabCommand, makecabDirectivePath)
 
-            Dim shellExOutput As String = Me.ShellExecute(QuoteString(g_MakecabExe) & " /V1 " & "/F " & QuoteString(makecabDirectivePath), True)
+            Me.ShellExecute(QuoteString(g_MakecabExe) & " /V1 " & "/F " & QuoteString(makecabDirectivePath), True)
             File.Delete(makecabDirectivePath)
 
             ' File.Move throws if the target already exists, so any earlier copy is removed first.
@@ -261,7 +261,7 @@ Public Class FormsPublisher
         End If
 
         'create a temp directory to extract the files from the xsn file
-        Dim tempdir As Object
+        Dim tempdir As String
         ' GetTempFileName creates name.tmp, so the folder named with the bare stem does not clash
         ' with that file. Both are removed once the form is packed.
         Dim tempFileName As String = Path.GetTempFileName()
@@ -547,8 +547,6 @@ Public Class FormsPublisher
     ''' that publishing reads.
     ''' </summary>
     Private Sub AddFilesToListBox(ByVal lst As System.Windows.Forms.ListView, ByVal files As String())
-
-        Dim nSize As Integer = files.Length
 
         'Delete existing items in the list view
         lst.Items.Clear()
