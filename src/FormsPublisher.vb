@@ -190,7 +190,7 @@ Public Class FormsPublisher
             Dim hsEnumerator As IDictionaryEnumerator
 
             Dim hsindex As Integer
-            Dim search, lastpart, replace1, attributevalue As String
+            Dim search, firstpart, lastpart As String
 
             hsEnumerator = hsSearchWords.GetEnumerator()
 
@@ -215,18 +215,16 @@ Public Class FormsPublisher
                         ' Keeps everything up to and including the opening quote. For example,
                         ' with key publishUrl and value "new", the line publishUrl="old" x="1"
                         ' becomes publishUrl="new" x="1" followed by a trailing space.
-                        lastpart = line.Substring(0, hsindex + search.Length)
+                        firstpart = line.Substring(0, hsindex + search.Length)
 
                         Dim index2 As Integer = line.IndexOf("""", hsindex + search.Length)
 
 
                         If (index2 > -1) Then
-                            attributevalue = line.Substring(index2)
+                            lastpart = line.Substring(index2)
                         End If
 
-                        replace1 = lastpart & hsEnumerator.Value.ToString & attributevalue & " "
-
-                        line = replace1
+                        line = firstpart & hsEnumerator.Value.ToString & lastpart & " "
 
                     End If
 
