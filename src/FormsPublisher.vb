@@ -550,12 +550,12 @@ Public Class FormsPublisher
         lst.Items.Clear()
 
         ' View the list.
-        Dim strFilesCollection As String
-        For Each strFilesCollection In files
+        Dim strFilePath As String
+        For Each strFilePath In files
 
-            Dim lvwItem As New ListViewItem(Path.GetFileName(strFilesCollection))
-            lvwItem.SubItems.Add(FileDateTime(strFilesCollection).ToShortDateString + " " + FileDateTime(strFilesCollection).ToShortTimeString)
-            lvwItem.Tag = strFilesCollection
+            Dim lvwItem As New ListViewItem(Path.GetFileName(strFilePath))
+            lvwItem.SubItems.Add(FileDateTime(strFilePath).ToShortDateString + " " + FileDateTime(strFilePath).ToShortTimeString)
+            lvwItem.Tag = strFilePath
 
             lst.Items.Add(lvwItem)
         Next
