@@ -65,24 +65,19 @@ Public Class ListViewColumnSorter
     ''' Zero-based subitem index; 0 is the item's own text.
     ''' </summary>
     Public Property SortColumn() As Integer
-        Set(
-            Value As Integer)
+        Set(ByVal Value As Integer)
             ColumnToSort = Value
         End Set
         Get
-
-
             Return ColumnToSort
         End Get
     End Property
 
     Public Property Order() As SortOrder
-        Set(
-            Value As SortOrder)
+        Set(ByVal Value As SortOrder)
             OrderOfSort = Value
         End Set
         Get
-
             Return OrderOfSort
         End Get
     End Property
