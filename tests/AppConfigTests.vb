@@ -1,5 +1,3 @@
-Imports FormTemplatePublisher
-
 Public Class AppConfigTests
 
     <Fact>

@@ -1,5 +1,3 @@
-Imports FormTemplatePublisher
-
 Public Class FileListTests
 
     Private Shared Function OpenWindow() As FormsPublisher

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports FormTemplatePublisher
-
 Public Class PublishTests
 
     Private Const Manifest As String =
