@@ -59,7 +59,7 @@ Public Class FormsPublisher
 
     End Function
 
-    Public Function SaveToFile(ByVal data As String, ByVal filePath As String)
+    Public Sub SaveToFile(ByVal data As String, ByVal filePath As String)
         Dim fs As FileStream = File.Create(filePath)
         fs.Close()
 
@@ -69,7 +69,7 @@ Public Class FormsPublisher
         wr.Flush()
         wr.Close()
         wr = Nothing
-    End Function
+    End Sub
 
     Public Function ExtractFilesFromXSN(ByVal xsnInputPath, ByVal outputFolder) As Integer
 
@@ -166,21 +166,21 @@ Public Class FormsPublisher
     ''' Every node matched by xpath is set to value, with a blocking message box before each change.
     ''' nm must map any prefix that xpath uses.
     ''' </summary>
-    Public Function ModifyAttribute(ByVal dom As XmlDocument, ByVal xpath As String, ByVal value As String, ByVal nm As XmlNamespaceManager)
+    Public Sub ModifyAttribute(ByVal dom As XmlDocument, ByVal xpath As String, ByVal value As String, ByVal nm As XmlNamespaceManager)
         Dim nl As XmlNodeList = dom.SelectNodes(xpath, nm)
         Dim node As XmlNode
         For Each node In nl
             MessageBox.Show("Replace:\t" + node.Value + "\nWith:\t" + value)
             node.Value = value
         Next
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Rewrites attribute values by plain text matching on each line, not through the XML parser.
     ''' Only the exact form key="..." on a single line is matched, and each key in hsSearchWords is
     ''' tried against every line.
     ''' </summary>
-    Public Function FixupXSF(ByVal xsfInputPath As String, ByVal xsfOutputPath As String, ByVal hsSearchWords As Hashtable)
+    Public Sub FixupXSF(ByVal xsfInputPath As String, ByVal xsfOutputPath As String, ByVal hsSearchWords As Hashtable)
 
         Try
             Dim sw As New StringWriter
@@ -246,7 +246,7 @@ Public Class FormsPublisher
         Catch ex As Exception
             Throw New Exception("Could not update xsf attributes.", ex)
         End Try
-    End Function
+    End Sub
 
     ''' <summary>
     ''' The order matters: unpack into a fresh temp folder, rewrite manifest.xsf in place, then
